@@ -41,7 +41,7 @@ Public Class Index
                 End If
             End If
         Catch ex As Exception
-            Response.Redirect("ErrorPage.aspx?er=" + ex.ToString())
+            Response.Redirect("ErrorPage.aspx?er=" + Server.UrlEncode(ex.ToString()))
         End Try
     End Sub
 
@@ -49,7 +49,7 @@ Public Class Index
         Try
             Response.Redirect("SignUp.aspx", False)
         Catch ex As Exception
-            Response.Redirect("ErrorPage.aspx?er=" + ex.ToString())
+            Response.Redirect("ErrorPage.aspx?er=" + Server.UrlEncode(ex.ToString()))
         End Try
     End Sub
 
@@ -70,7 +70,7 @@ Public Class Index
                 End If
             End If
         Catch ex As Exception
-            Response.Redirect("ErrorPage.aspx?er=" + ex.ToString())
+            Response.Redirect("ErrorPage.aspx?er=" + Server.UrlEncode(ex.ToString()))
         End Try
     End Sub
 End Class
