@@ -21,11 +21,11 @@ Public Class SignUpComplete
         'Put user code to initialize the page here
     End Sub
 
-    Private Sub FinalizeSignup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FinalizeSignup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FinalizeSignup.Click
         Try
-            Response.Redirect("Index.aspx", False)
+            Response.Redirect("index.aspx", False)
         Catch ex As Exception
-            Response.Redirect("ErrorPage.aspx?er=" + ex.ToString())
+            Response.Redirect("ErrorPage.aspx?er=" + Server.UrlEncode(ex.ToString()))
         End Try
     End Sub
 

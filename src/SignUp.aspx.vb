@@ -41,7 +41,7 @@ Public Class WebForm3
             titleName.Text = "Sign Up"
 
         Catch ex As Exception
-            Response.Redirect("ErrorPage.aspx?er=" + ex.ToString())
+            Response.Redirect("ErrorPage.aspx?er=" + Server.UrlEncode(ex.ToString()))
         End Try
     End Sub
 
@@ -49,7 +49,7 @@ Public Class WebForm3
         Try
             Response.Redirect("SignUpComplete.aspx", False)
         Catch ex As Exception
-            Response.Redirect("ErrorPage.aspx?er=" + ex.ToString())
+            Response.Redirect("ErrorPage.aspx?er=" + Server.UrlEncode(ex.ToString()))
         End Try
     End Sub
 End Class
