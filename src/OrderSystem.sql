@@ -1,0 +1,1 @@
+CREATE TABLE webUsers (userName TEXT NOT NULL, password TEXT NOT NULL);
