@@ -36,8 +36,10 @@ Public Class WebForm3
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            AccountType.Items.Add("Web User")
-            AccountType.Items.Add("Courier")
+            If Not IsPostBack Then
+                AccountType.Items.Add("Web User")
+                AccountType.Items.Add("Courier")
+            End If
             titleName.Text = "Sign Up"
 
         Catch ex As Exception

@@ -34,6 +34,8 @@ Public Class Index
                     LoginMessage.Text = "--  Please Enter your Username and  Password  --"
                 ElseIf (ErMSg = "NoRights") Then
                     LoginMessage.Text = "--  You are not logged in or don't have the rights to view this page...  --"
+                ElseIf (ErMSg = "NoUserorPass") Then
+                    LoginMessage.Text = "--  Wrong Username or Password  --"
                 Else
                     If (ErMSg = "NoUserType") Then
                         LoginMessage.Text = "--  Please select a user type (Web User, Courier)  --"
@@ -61,7 +63,17 @@ Public Class Index
             ElseIf (WebUser.Checked = False And Courier.Checked = False) Then
                 Response.Redirect("index.aspx?er=NoUserType", False)
             Else
-                If (WebUser.Checked = clicked) Then
+                Dim conn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\Inetpub\wwwroot\WebApplication1\OrderSystem.mdb")
+                Dim oleDa As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM webUsers WHERE (userName = @userName) AND (password = @password)", conn)
+                Dim ds As New DataSet
+                oleDa.SelectCommand.Parameters.AddWithValue("@userName", username.Text)
+                oleDa.SelectCommand.Parameters.AddWithValue("@password", Password.Text)
+                oleDa.Fill(ds)
+                oleDa.Dispose()
+                conn.Dispose()
+                If (ds.Tables(0).Rows.Count = 0) Then
+                    Response.Redirect("index.aspx?er=NoUserorPass", False)
+                ElseIf (WebUser.Checked = clicked) Then
                     Session("userType") = "WebUser"
                     Response.Redirect("WebUser/WebUserIndex.aspx", False)
                 ElseIf (Courier.Checked = clicked) Then

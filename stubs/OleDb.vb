@@ -1,5 +1,5 @@
 ' Stand-in for the Jet OLE DB provider (the Windows-only Microsoft Access database engine), which can't be had here.
-' It holds only the members that WebForm2 calls and hands the work to SQLite: the file that Data Source names is
+' It holds only the members that WebForm2 and Index call and hands the work to SQLite: the file that Data Source names is
 ' opened, by its name, in the site's folder, and the SQL runs as it is.
 Imports System.Data.Common
 Imports Mono.Data.Sqlite
@@ -29,6 +29,12 @@ Namespace Global.System.Data.OleDb
         Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As OleDbConnection)
             Adapter = New SqliteDataAdapter(selectCommandText, selectConnection.Connection)
         End Sub
+
+        Public ReadOnly Property SelectCommand As SqliteCommand
+            Get
+                Return Adapter.SelectCommand
+            End Get
+        End Property
 
         Public Function Fill(ByVal dataSet As DataSet) As Integer
             Return Adapter.Fill(dataSet)

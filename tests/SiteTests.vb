@@ -50,12 +50,18 @@ Public Class SiteTests
     End Sub
 
     <Theory>
-    <InlineData("demo", "", "WebUser", "index.aspx?er=BlankUserorPass")>
-    <InlineData("demo", "secret", "", "index.aspx?er=NoUserType")>
-    <InlineData("demo", "secret", "WebUser", "WebUser/WebUserIndex.aspx")>
-    <InlineData("demo", "secret", "Courier", "Courier/CourierIndex.aspx")>
+    <InlineData("demo_user", "", "WebUser", "index.aspx?er=BlankUserorPass")>
+    <InlineData("demo_user", "PASSWORD_PLACEHOLDER", "", "index.aspx?er=NoUserType")>
+    <InlineData("demo_user", "secret", "WebUser", "index.aspx?er=NoUserorPass")>
+    <InlineData("demo_user", "PASSWORD_PLACEHOLDER", "WebUser", "WebUser/WebUserIndex.aspx")>
+    <InlineData("demo_user", "PASSWORD_PLACEHOLDER", "Courier", "Courier/CourierIndex.aspx")>
     Public Sub LoginLeadsWhereTheFormSays(ByVal userName As String, ByVal password As String, ByVal userType As String, ByVal location As String)
-        PostBack("index.aspx", "login", location, "username", userName, "Password", password, "UserType", userType)
+        Sql("INSERT INTO webUsers (userName, password) VALUES ($userName, $password)")
+        Try
+            PostBack("index.aspx", "login", location, "username", userName, "Password", password, "UserType", userType)
+        Finally
+            Sql("DELETE FROM webUsers WHERE userName = $userName")
+        End Try
     End Sub
 
     <Fact>
