@@ -1,4 +1,4 @@
-<%@ Page AutoEventWireup="false" Codebehind="ExtendedSubMenu.aspx.vb" Inherits="WebApplication1.SignUpComplete" %>
+<%@ Page AutoEventWireup="false" Codebehind="SignUpComplete.aspx.vb" Inherits="WebApplication1.SignUpComplete" %>
 <html>
 <body>
 <form id="frmSignUpComplete" runat="server">
