@@ -1,4 +1,4 @@
-<%@ Page AutoEventWireup="false" Codebehind="SignUp.aspx.vb" Inherits="WebApplication1.WebForm3" %>
+<%@ Page AutoEventWireup="false" Codebehind="SignUp.aspx.vb" Inherits="WebApplication1.SignUp" %>
 <html>
 <body>
 <form id="frmSignUp" runat="server">

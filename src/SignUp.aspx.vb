@@ -1,4 +1,4 @@
-Public Class WebForm3
+Public Class SignUp
     Inherits System.Web.UI.Page
     Protected WithEvents State As System.Web.UI.WebControls.TextBox
     Protected WithEvents titleName As System.Web.UI.WebControls.Label
