@@ -56,7 +56,6 @@ Public Class Index
     End Sub
 
     Private Sub login_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles login.Click
-        Dim clicked As Boolean = True
         Try
             If (username.Text = "") Or (Password.Text = "") Then
                 Response.Redirect("index.aspx?er=BlankUserorPass", False)
@@ -73,10 +72,10 @@ Public Class Index
                 conn.Dispose()
                 If (ds.Tables(0).Rows.Count = 0) Then
                     Response.Redirect("index.aspx?er=NoUserorPass", False)
-                ElseIf (WebUser.Checked = clicked) Then
+                ElseIf (WebUser.Checked) Then
                     Session("userType") = "WebUser"
                     Response.Redirect("WebUser/WebUserIndex.aspx", False)
-                ElseIf (Courier.Checked = clicked) Then
+                ElseIf (Courier.Checked) Then
                     Session("userType") = "CourierUser"
                     Response.Redirect("Courier/CourierIndex.aspx", False)
                 End If
